@@ -9,7 +9,7 @@ Public Class INI
 	Private Shared Function GetPrivateProfileString(<MarshalAs(UnmanagedType.VBByRefStr)> ByRef lpApplicationName As String, _
 			<MarshalAs(UnmanagedType.LPTStr)> ByVal lpKeyName As String, _
 			<MarshalAs(UnmanagedType.LPTStr)> ByVal lpDefault As String, _
-			<MarshalAs(UnmanagedType.LPTStr)> ByVal lpReturnedString As String, _
+			<MarshalAs(UnmanagedType.LPWStr)> ByVal lpReturnedString As String, _
 			ByVal nSize As Integer, _
 			<MarshalAs(UnmanagedType.LPTStr)> ByVal lpFileName As String) As Integer
 	End Function

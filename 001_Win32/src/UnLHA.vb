@@ -151,7 +151,7 @@ Public Class UnLHA
         strArchiveFile = PathRevision(strArchiveFile)
         strSourceFile = PathRevision(strSourceFile)
 
-        Dim sts As Integer = Unlha(0, "a " + strSourceFile + " -d1 " + strArchiveFile, Nothing, 0)
+        Dim sts As Integer = Unlha(0, "a " + strArchiveFile + " -d1 " + strSourceFile, Nothing, 0)
         If sts <> 0 Then
             Throw New ApplicationException("圧縮に失敗しました")
         End If
