@@ -56,12 +56,12 @@ Public Class clsSearch
             workers.Add(worker)
         Next
 
+        ' Messages are pumped while waiting, so owner and the main window keep painting.
         For Each worker As Thread In workers
             Do Until worker.Join(50)
                 Application.DoEvents()
             Loop
         Next
-        owner.Refresh()
 
         Return Array.FindAll(results, Function(n) n IsNot Nothing)
     End Function
