@@ -95,7 +95,7 @@ int Unlha(int hwnd, const char *cmdLine, char *output, int size)
             continue; /* switches such as -d1 are accepted */
         if (!archive)
             archive = words[i];
-        else if (!base && !files && words[i][strlen(words[i]) - 1] == '/')
+        else if (!base && !files && words[i][0] && words[i][strlen(words[i]) - 1] == '/')
             base = words[i];
         else
             names[files++] = words[i];
