@@ -42,22 +42,24 @@ int SendARP(uint32_t DestIP, int32_t SrcIP, unsigned char *pMacAddr, int32_t *Ph
     struct sockaddr_in to = { .sin_family = AF_INET, .sin_port = htons(9) };
     char ip[INET_ADDRSTRLEN];
     unsigned char mac[6];
+    int found;
     (void)SrcIP;
 
     to.sin_addr.s_addr = DestIP;
     inet_ntop(AF_INET, &to.sin_addr, ip, sizeof ip);
-    if (!lookup(ip, mac)) {
+    found = lookup(ip, mac);
+    if (!found) {
         int s = socket(AF_INET, SOCK_DGRAM, 0);
         if (s >= 0) {
             sendto(s, "", 0, 0, (struct sockaddr *)&to, sizeof to);
             close(s);
         }
         /* Wait up to a second for the kernel to complete the entry. */
-        for (int i = 0; i < 20 && !lookup(ip, mac); i++)
+        for (int i = 0; i < 20 && !(found = lookup(ip, mac)); i++)
             usleep(50000);
-        if (!lookup(ip, mac))
-            return ERROR_BAD_NET_NAME;
     }
+    if (!found)
+        return ERROR_BAD_NET_NAME;
     if (*PhyAddrLen < 6)
         return ERROR_BUFFER_OVERFLOW;
     memcpy(pMacAddr, mac, 6);

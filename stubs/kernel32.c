@@ -69,7 +69,8 @@ static int section_end(Profile *p, int start)
 /* The line index of key inside the section at start, or -1; *value points at its trimmed value. */
 static int find_key(Profile *p, int start, const char *key, char **value)
 {
-    for (int i = start + 1; i < section_end(p, start); i++) {
+    int end = section_end(p, start);
+    for (int i = start + 1; i < end; i++) {
         char *eq = strchr(p->lines[i], '=');
         if (eq) {
             size_t n = eq - p->lines[i];
@@ -117,22 +118,17 @@ int GetPrivateProfileString(const char *section, const char *key, const char *de
                             int size, const char *file)
 {
     Profile p;
-    char *value = NULL;
-    char fallback[4096];
-    int start, result;
+    char fallback[4096], *value, *found;
+    int start, result, loaded = section && key && load(file, &p);
 
     snprintf(fallback, sizeof fallback, "%s", def ? def : "");
     value = trim(fallback);
-    if (section && key && load(file, &p)) {
-        char *found;
-        start = find_section(&p, section);
-        if (start >= 0 && find_key(&p, start, key, &found) >= 0)
-            value = trim(found);
-        result = copy_utf16(value, returned, size);
+    if (loaded && (start = find_section(&p, section)) >= 0 && find_key(&p, start, key, &found) >= 0)
+        value = trim(found);
+    result = copy_utf16(value, returned, size);
+    if (loaded)
         unload(&p);
-        return result;
-    }
-    return copy_utf16(value, returned, size);
+    return result;
 }
 
 int WritePrivateProfileString(const char *section, const char *key, const char *value, const char *file)
