@@ -78,8 +78,12 @@ Public Class INI
 		End If
 
 		' IsNumeric accepts text that CInt cannot take unchanged. "2.5" becomes 2 by banker's
-		' rounding, and "3000000000" passes the check but raises OverflowException here.
-		cnt = CInt(buf)
+		' rounding, and "3000000000" passes the check but is out of range, so gives intDefault.
+		Try
+			cnt = CInt(buf)
+		Catch ex As OverflowException
+			cnt = intDefault
+		End Try
 
 		Return cnt
 

@@ -76,8 +76,9 @@ Public Class frmMain
     End Sub
 
     Private Sub 情報ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 情報ToolStripMenuItem.Click
-        Dim info As New InfoForm
-        info.ShowDialog()
+        Using info As New InfoForm
+            info.ShowDialog()
+        End Using
     End Sub
 
     Private Sub IPをコピーToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles IPをコピーToolStripMenuItem.Click

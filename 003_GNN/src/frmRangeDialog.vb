@@ -86,6 +86,7 @@ Public Class frmRangeDialog
             Me.DialogResult = Windows.Forms.DialogResult.OK
 
         Catch ex As Exception
+            Me.Enabled = True
             MessageBox.Show("エラーが発生しました" & vbCrLf & ex.Message, "確認", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub

@@ -41,13 +41,25 @@ Public Class RangeDialogTests
     End Sub
 
     <Fact>
-    Public Sub EmptyOctetShowsTheErrorBox()
+    Public Sub EmptyFieldShowsTheErrorBoxAndLeavesTheDialogUsable()
         Using dialog As New frmRangeDialog
             dialog.Show()
             dialog.txtIPa4.Text = ""
             Dim shown As Func(Of String) = closeNextMessageBox(DialogResult.OK)
             dialog.btnOK.PerformClick()
             Assert.Contains("エラーが発生しました", shown())
+            Assert.Equal(DialogResult.None, dialog.DialogResult)
+
+            ' The thread count is read after the dialog is disabled for the search.
+            Dim range As String() = {"127", "0", "0", "1", "127", "0", "0", "1"}
+            For i As Integer = 0 To 7
+                fields(dialog)(i).Text = range(i)
+            Next
+            dialog.txtMaxThread.Text = ""
+            shown = closeNextMessageBox(DialogResult.OK)
+            dialog.btnOK.PerformClick()
+            Assert.Contains("エラーが発生しました", shown())
+            Assert.True(dialog.Enabled)
             Assert.Equal(DialogResult.None, dialog.DialogResult)
         End Using
     End Sub
