@@ -13,6 +13,13 @@ Public Class RangeDialogTests
         Return {dialog.txtIPa1, dialog.txtIPa2, dialog.txtIPa3, dialog.txtIPa4, dialog.txtIPb1, dialog.txtIPb2, dialog.txtIPb3, dialog.txtIPb4}
     End Function
 
+    ''' <summary>Puts the eight octets of the begin and end addresses into the dialog's fields.</summary>
+    Private Shared Sub setRange(ByVal dialog As frmRangeDialog, ByVal ParamArray octets As String())
+        For i As Integer = 0 To 7
+            fields(dialog)(i).Text = octets(i)
+        Next
+    End Sub
+
     ''' <summary>Answers the next message box with answer and returns a function giving its text.</summary>
     Friend Shared Function closeNextMessageBox(ByVal answer As DialogResult) As Func(Of String)
         Dim seen As String = Nothing
@@ -51,10 +58,7 @@ Public Class RangeDialogTests
             Assert.Equal(DialogResult.None, dialog.DialogResult)
 
             ' The thread count is read after the dialog is disabled for the search.
-            Dim range As String() = {"127", "0", "0", "1", "127", "0", "0", "1"}
-            For i As Integer = 0 To 7
-                fields(dialog)(i).Text = range(i)
-            Next
+            setRange(dialog, "127", "0", "0", "1", "127", "0", "0", "1")
             dialog.txtMaxThread.Text = ""
             shown = closeNextMessageBox(DialogResult.OK)
             dialog.btnOK.PerformClick()
@@ -68,10 +72,7 @@ Public Class RangeDialogTests
     Public Sub MoreThan12800HostsAsksFirst()
         Using dialog As New frmRangeDialog
             dialog.Show()
-            Dim range As String() = {"127", "0", "0", "0", "127", "0", "255", "255"}
-            For i As Integer = 0 To 7
-                fields(dialog)(i).Text = range(i)
-            Next
+            setRange(dialog, "127", "0", "0", "0", "127", "0", "255", "255")
             Dim shown As Func(Of String) = closeNextMessageBox(DialogResult.No)
             dialog.btnOK.PerformClick()
             Assert.Contains("検索対象のホストが多すぎます", shown())
