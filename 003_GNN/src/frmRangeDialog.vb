@@ -93,17 +93,17 @@ Public Class frmRangeDialog
 
     Private Sub cboTarget_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cboTarget.SelectedIndexChanged
         Dim selectedStatus As Status.IpStatus = CType(cboTarget.SelectedItem, Status.IpStatus)
-        Dim begin As Byte() = selectedStatus.NetworkAddress.GetAddressBytes
-        txtIPa1.Text = begin(0).ToString
-        txtIPa2.Text = begin(1).ToString
-        txtIPa3.Text = begin(2).ToString
-        txtIPa4.Text = begin(3).ToString
+        Dim beginBytes As Byte() = selectedStatus.NetworkAddress.GetAddressBytes
+        txtIPa1.Text = beginBytes(0).ToString
+        txtIPa2.Text = beginBytes(1).ToString
+        txtIPa3.Text = beginBytes(2).ToString
+        txtIPa4.Text = beginBytes(3).ToString
 
-        Dim [eNd] As Byte() = selectedStatus.BroadcastAddress.GetAddressBytes
-        txtIPb1.Text = [eNd](0).ToString
-        txtIPb2.Text = [eNd](1).ToString
-        txtIPb3.Text = [eNd](2).ToString
-        txtIPb4.Text = [eNd](3).ToString
+        Dim endBytes As Byte() = selectedStatus.BroadcastAddress.GetAddressBytes
+        txtIPb1.Text = endBytes(0).ToString
+        txtIPb2.Text = endBytes(1).ToString
+        txtIPb3.Text = endBytes(2).ToString
+        txtIPb4.Text = endBytes(3).ToString
     End Sub
 
 End Class
