@@ -7,7 +7,6 @@ Imports System.IO
 ''' ApplicationException.
 ''' </summary>
 Public Class UnLHA
-	Inherits Object
 
     <DllImport("unlha32")> _
     Private Shared Function UnlhaGetVersion() As UInt16
@@ -75,12 +74,11 @@ Public Class UnLHA
     
     Private Shared Function IsUnlhaReady() As Boolean
         ' This returns True or throws; it never returns False.
-        Dim bolRet As Boolean = False
         ' The version is discarded. The call only proves the DLL can be loaded, since a missing
         ' DLL makes the call itself throw.
         Try
             'DLLが存在するか？
-            Dim us As UShort = UnlhaGetVersion()
+            UnlhaGetVersion()
         Catch ex As Exception
             Throw New ApplicationException("Unlha32.dllがインストールされていません")
         End Try
@@ -88,20 +86,18 @@ Public Class UnLHA
             'DLLが組み込み可能状態か？
             Throw New ApplicationException("DLLが動作中")
         End If
-        bolRet = True
-
-        Return bolRet
+        Return True
     End Function
 
-    Private Shared Function PathRevision(ByVal strPath As String) As String
+    Private Shared Function QuotePath(ByVal strPath As String) As String
         '''<summary>ダブルクォーテーションにくくる</summary>
-        Dim strPat As String = strPath
+        Dim strQuoted As String = strPath
         ' Spaces separate arguments on the command line, so a path containing one is quoted. A
         ' path whose only space is its first character is left unquoted.
         If strPath.IndexOf(" "c) > 0 Then
-            strPat = """" & strPath & """"
+            strQuoted = """" & strPath & """"
         End If
-        Return strPat
+        Return strQuoted
     End Function
 
     Public Shared Sub LhaExtractArchive(ByVal archiveFile As String, ByVal extractDir As String)
@@ -120,14 +116,14 @@ Public Class UnLHA
             Throw New ApplicationException("対応書庫ではありません")
         End If
 
-        archiveFile = PathRevision(archiveFile)
+        archiveFile = QuotePath(archiveFile)
 
         ' The separator is added before quoting so it lands inside the quotes, e.g. C:\My Dir
         ' becomes "C:\My Dir\".
         If extractDir.EndsWith("\") = False Then
             extractDir += "\"
         End If
-        extractDir = PathRevision(extractDir)
+        extractDir = QuotePath(extractDir)
 
         ' With quoting the command reads x "C:\a b.lzh" "C:\My Dir\" *. Any nonzero status is
         ' treated as failure.
@@ -148,8 +144,8 @@ Public Class UnLHA
             Return
         End If
 
-        strArchiveFile = PathRevision(strArchiveFile)
-        strSourceFile = PathRevision(strSourceFile)
+        strArchiveFile = QuotePath(strArchiveFile)
+        strSourceFile = QuotePath(strSourceFile)
 
         Dim sts As Integer = Unlha(0, "a " + strArchiveFile + " -d1 " + strSourceFile, Nothing, 0)
         If sts <> 0 Then
