@@ -34,20 +34,18 @@ Public Class INI
 		''' <param name="strDefault">キー値がない場合に返される初期化文字列</param>
 		''' <returns>キーの格納されている文字列を返す。なければstrDefaultの値を返す。</returns>
 		''' <remarks>GetPrivateProfileStringをラップしています。</remarks>
-		Dim ret As Integer
-
 		'格納されている文字列を格納するための変数を用意
-		Dim sPath As String = Space(255)
+		Dim sBuffer As String = Space(255)
 
 		' INIファイルからデータを取得する
-		ret = GetPrivateProfileString(section, key, strDefault, sPath, sPath.Length, fileName)
+		GetPrivateProfileString(section, key, strDefault, sBuffer, sBuffer.Length, fileName)
 
 		'先頭から\0までを返す
-		sPath = Left(sPath, InStr(1, sPath, vbNullChar) - 1)
+		sBuffer = Left(sBuffer, InStr(1, sBuffer, vbNullChar) - 1)
 
 		' Only the text before the first null is returned, so the spaces padding the buffer never
 		' reach the caller.
-		Return sPath
+		Return sBuffer
 
 	End Function
 
@@ -65,7 +63,7 @@ Public Class INI
 		''' <returns>キーの格納されている値を返す。なければintDefaultの値を返す</returns>
 		''' <remarks>GetPrivateProfileStringをラップしています。</remarks>
 		'戻り値のバッファ
-		Dim cnt As Integer = 0
+		Dim intValue As Integer = 0
 
 		Dim buf As String = ""
 
@@ -80,12 +78,12 @@ Public Class INI
 		' IsNumeric accepts text that CInt cannot take unchanged. "2.5" becomes 2 by banker's
 		' rounding, and "3000000000" passes the check but is out of range, so gives intDefault.
 		Try
-			cnt = CInt(buf)
+			intValue = CInt(buf)
 		Catch ex As OverflowException
-			cnt = intDefault
+			intValue = intDefault
 		End Try
 
-		Return cnt
+		Return intValue
 
 	End Function
 
