@@ -5,7 +5,7 @@ Imports JalsaTro.BaseUtil
 
 ''' <summary>
 ''' Drives the search dialog under Xvfb. A message box that the dialog opens is closed by
-''' closeNextMessageBox, which records its text from Mono's message box form.
+''' pressOK, which records its text from Mono's message box form.
 ''' </summary>
 Public Class RangeDialogTests
 
@@ -14,14 +14,14 @@ Public Class RangeDialogTests
     End Function
 
     ''' <summary>Puts the eight octets of the begin and end addresses into the dialog's fields.</summary>
-    Private Shared Sub setRange(ByVal dialog As frmRangeDialog, ByVal ParamArray octets As String())
+    Friend Shared Sub setRange(ByVal dialog As frmRangeDialog, ByVal ParamArray octets As String())
         For i As Integer = 0 To 7
             fields(dialog)(i).Text = octets(i)
         Next
     End Sub
 
-    ''' <summary>Answers the next message box with answer and returns a function giving its text.</summary>
-    Friend Shared Function closeNextMessageBox(ByVal answer As DialogResult) As Func(Of String)
+    ''' <summary>Presses the dialog's OK button, answers the message box it opens with answer and returns its text.</summary>
+    Private Shared Function pressOK(ByVal dialog As frmRangeDialog, ByVal answer As DialogResult) As String
         Dim seen As String = Nothing
         Dim timer As New Timer With {.Interval = 100}
         AddHandler timer.Tick, Sub()
@@ -35,7 +35,8 @@ Public Class RangeDialogTests
                                    Next
                                End Sub
         timer.Start()
-        Return Function() seen
+        dialog.btnOK.PerformClick()
+        Return seen
     End Function
 
     <Fact>
@@ -52,17 +53,13 @@ Public Class RangeDialogTests
         Using dialog As New frmRangeDialog
             dialog.Show()
             dialog.txtIPa4.Text = ""
-            Dim shown As Func(Of String) = closeNextMessageBox(DialogResult.OK)
-            dialog.btnOK.PerformClick()
-            Assert.Contains("エラーが発生しました", shown())
+            Assert.Contains("エラーが発生しました", pressOK(dialog, DialogResult.OK))
             Assert.Equal(DialogResult.None, dialog.DialogResult)
 
             ' The thread count is read after the dialog is disabled for the search.
             setRange(dialog, "127", "0", "0", "1", "127", "0", "0", "1")
             dialog.txtMaxThread.Text = ""
-            shown = closeNextMessageBox(DialogResult.OK)
-            dialog.btnOK.PerformClick()
-            Assert.Contains("エラーが発生しました", shown())
+            Assert.Contains("エラーが発生しました", pressOK(dialog, DialogResult.OK))
             Assert.True(dialog.Enabled)
             Assert.Equal(DialogResult.None, dialog.DialogResult)
         End Using
@@ -73,9 +70,7 @@ Public Class RangeDialogTests
         Using dialog As New frmRangeDialog
             dialog.Show()
             setRange(dialog, "127", "0", "0", "0", "127", "0", "255", "255")
-            Dim shown As Func(Of String) = closeNextMessageBox(DialogResult.No)
-            dialog.btnOK.PerformClick()
-            Assert.Contains("検索対象のホストが多すぎます", shown())
+            Assert.Contains("検索対象のホストが多すぎます", pressOK(dialog, DialogResult.No))
             Assert.True(dialog.Enabled)
             Assert.Equal(DialogResult.None, dialog.DialogResult)
         End Using

@@ -17,10 +17,7 @@ Public Class SearchTests
                                        Dim dialog As frmRangeDialog = Application.OpenForms.OfType(Of frmRangeDialog).FirstOrDefault
                                        If dialog Is Nothing OrElse Not dialog.Visible Then Return
                                        timer.Stop()
-                                       Dim first As Byte() = IPAddress.Parse(env("FIRST_IP")).GetAddressBytes
-                                       Dim last As Byte() = IPAddress.Parse(env("LAST_IP")).GetAddressBytes
-                                       dialog.txtIPa1.Text = first(0) : dialog.txtIPa2.Text = first(1) : dialog.txtIPa3.Text = first(2) : dialog.txtIPa4.Text = first(3)
-                                       dialog.txtIPb1.Text = last(0) : dialog.txtIPb2.Text = last(1) : dialog.txtIPb3.Text = last(2) : dialog.txtIPb4.Text = last(3)
+                                       RangeDialogTests.setRange(dialog, (env("FIRST_IP") & "." & env("LAST_IP")).Split("."c))
                                        dialog.chkUseNBT.Checked = True
                                        dialog.rbHostNormal.Checked = True
                                        dialog.btnOK.PerformClick()
